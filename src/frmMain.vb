@@ -565,6 +565,17 @@ Friend Class frmMain
 
     End Function
 
+    Function GetShellopenIconAsImage(ByVal argPath As String) As Image
+
+        ' A file gets the icon that the system associates with it; a folder, or a path that is
+        ' neither, gets the application icon.
+        If IO.File.Exists(argPath) Then
+            Return Icon.ExtractAssociatedIcon(argPath).ToBitmap()
+        End If
+        Return SystemIcons.Application.ToBitmap()
+
+    End Function
+
 
 
     Private Sub TreeView1_NodeMouseDoubleClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.TreeNodeMouseClickEventArgs) Handles TreeView1.NodeMouseDoubleClick
