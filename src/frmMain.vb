@@ -50,8 +50,9 @@ Friend Class frmMain
     End Property
 
     ''' <summary>
-    ''' Busy-waits on VB Timer (seconds since midnight) on the calling thread. No window messages
-    ''' are handled while it runs, so the form neither repaints nor responds.
+    ''' Busy-waits on VB Timer (seconds since midnight) on the calling thread; the elapsed time is
+    ''' taken modulo a day, so a wait carries on across midnight. No window messages are handled
+    ''' while it runs, so the form neither repaints nor responds.
     ''' </summary>
     Sub Tdelay(ByRef delaytime As Double)
         'DelayTime units - seconds, passed by reference
@@ -60,7 +61,7 @@ Friend Class frmMain
 
         Try
             ElapTime = VB.DateAndTime.Timer
-            Do Until VB.DateAndTime.Timer >= ElapTime + delaytime
+            Do Until (VB.DateAndTime.Timer - ElapTime + 86400) Mod 86400 >= delaytime
             Loop
 
         Catch ex As Exception
@@ -371,10 +372,15 @@ Friend Class frmMain
     End Sub
 
     Private Sub cmdBaud_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdBaud.Click
-        ' Option Strict Off converts the text to Integer implicitly, so the box must hold a whole
-        ' number.
-        MSComm1.BaudRate = Baud_Combo.Text
-        txtResults.Text = "Baud rate set to " & Baud_Combo.Text & " baud"
+        ' Option Strict Off converts the text to Integer implicitly; text that is not a valid rate
+        ' leaves the rate as it was and is reported.
+        Try
+            MSComm1.BaudRate = Baud_Combo.Text
+            txtResults.Text = "Baud rate set to " & Baud_Combo.Text & " baud"
+        Catch ex As Exception
+            txtError.Text = "Baud rate error =" & ex.Message
+            txtError.Visible = True ' Turn on the error textbox
+        End Try
     End Sub
 
     Private Sub cmdInitCP_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdInitCP.Click
@@ -558,6 +564,7 @@ Friend Class frmMain
         End If
 
         If Not ImageList2.Images.ContainsKey(imageKey) Then
+            ImageList2.Images.Add(imageKey, GetShellopenIconAsImage(argPath))
             ImageList2.Images.Add(imageKey & "-open", GetShellopenIconAsImage(argPath))
         End If
 
@@ -667,7 +674,8 @@ Friend Class frmMain
             MsgBox("File must be a .csv file.  Correct file type and retry", vbOKOnly, "Invalid file type")
             Exit Sub
         End If
-        Using TblReader As New Microsoft.VisualBasic.FileIO.TextFieldParser(Text1)
+        ' The node's Tag holds the file's full path, so a table in a subfolder is found too.
+        Using TblReader As New Microsoft.VisualBasic.FileIO.TextFieldParser(TreeView1.SelectedNode.Tag.ToString)
             With TblReader
                 .TextFieldType = Microsoft.VisualBasic.FileIO.FieldType.Delimited
                 .SetDelimiters(",")
@@ -700,6 +708,9 @@ Friend Class frmMain
                     Cmdstr = ""
                     Try
                         SplitString = .ReadFields()
+                        ' A short row is padded with empty fields, so no value is left over from
+                        ' the row before.
+                        ReDim Preserve SplitString(7)
 
                         ' Columns used are 0 number, 1 name, 2 and 3 states, 5 type, 6 subsystem
                         ' and 7 command list; column 4 is not read.
@@ -754,8 +765,10 @@ Friend Class frmMain
                             Sout(Cmdstr)
 
                             ' Val reads the leading number of the reply, so an empty or
-                            ' non-numeric reply counts as 0, meaning no error.
-                            If Val(Rdg) <> 0 Then
+                            ' non-numeric reply counts as 0, meaning no error. A failed query
+                            ' leaves the previous reply in Rdg, so ErrFlg flags the row instead.
+                            If ErrFlg <> 0 Then Rdg = "(no reply)"
+                            If Val(Rdg) <> 0 Or ErrFlg <> 0 Then
                                 txtResults.Text = txtResults.Text & NL & CmdValDisp & " Line " & Str(rowCount) & " has ESR error of " & Rdg
                                 ESRCnt += 1
                             Else
@@ -766,6 +779,9 @@ Friend Class frmMain
 
                         rowCount += 1
                     Catch ex As Microsoft.VisualBasic.FileIO.MalformedLineException
+                        ' Loading stops at the row; it is listed, and ErrFlg keeps Save Table off.
+                        txtResults.Text = txtResults.Text & NL & "Line " & Str(rowCount) & " is not valid, loading stopped"
+                        ErrFlg = 1
                         Exit While
                     End Try
                 End While
@@ -915,7 +931,11 @@ Friend Class frmMain
 
         Tdelay(6)
         ckPrompt.Checked = True
-        txtResults.Text = "Save operation complete"
+        If ErrFlg <> 0 Then
+            txtResults.Text = "Save operation failed"
+        Else
+            txtResults.Text = "Save operation complete"
+        End If
 
     End Sub
 End Class

@@ -74,6 +74,10 @@ Public Class FormTests
         Form.cmdBaud.PerformClick()
         Assert.Equal(19200, Form.MSComm1.BaudRate)
         Assert.Equal("Baud rate set to 19200 baud", Form.txtResults.Text)
+        Form.Baud_Combo.Text = "fast"
+        Form.cmdBaud.PerformClick()
+        Assert.Equal(19200, Form.MSComm1.BaudRate)
+        Assert.True(Form.txtError.Visible)
     End Sub
 
     <Fact>
@@ -119,19 +123,34 @@ Public Class FormTests
 
     <Fact>
     Public Sub LoadTableAssignsEveryRowAndEnablesSave()
+        IO.File.WriteAllText(IO.Path.Combine(IO.Directory.CreateDirectory("tables").FullName, "sub.csv"), "1,LOAD,1,1,x,BOOL,OUTP" & vbCrLf)
         LoadTable(Table)
         Assert.Equal({"1,VOLT,0,1,NUM,SOUR", "2,CURR,0,0,NUM,SOUR", "3,OUTP,1,0,BOOL,OUTP"}, Instrument.Table.Values)
         Assert.EndsWith(vbCrLf & "3,OUTP,1,0,BOOL,OUTP" & vbCrLf & "File successfully loaded", Form.txtResults.Text)
         Assert.True(Form.cmdSave.Enabled)
+        ' A table in a subfolder of the tree.
+        Dim folderNode = Form.TreeView1.Nodes(0).Nodes.Cast(Of TreeNode)().First(Function(node) node.Text = "tables")
+        folderNode.Expand()
+        ClickNode(folderNode.Nodes(0))
+        Form.cmdLoadTable.PerformClick()
+        Assert.Equal("1,LOAD,1,1,BOOL,OUTP", Instrument.Table(1))
     End Sub
 
     <Fact>
-    Public Sub LoadTableFlagsARefusedRowAndKeepsSaveOff()
+    Public Sub LoadTableFlagsFailedRowsAndKeepsSaveOff()
         LoadTable("1,VOLT,0,1,x,NUM,SOUR" & vbCrLf & "2,,0,0,x,NUM,SOUR" & vbCrLf & "3,OUTP,1,0,x,BOOL,OUTP" & vbCrLf)
         Assert.Equal({1, 3}, Instrument.Table.Keys)
         Assert.Contains(vbCrLf & "2,,0,0,NUM,SOUR Line  2 has ESR error of 16" & vbCrLf, Form.txtResults.Text)
         Assert.EndsWith("Check list for loading errors", Form.txtResults.Text)
         Assert.False(Form.cmdSave.Enabled)
+        ' A row that cannot be parsed stops the load.
+        LoadTable("1,CURR,0,0,x,NUM,SOUR" & vbCrLf & "2,""VOLT,0,1,x,NUM,SOUR" & vbCrLf)
+        Assert.EndsWith("Line  2 is not valid, loading stopped" & vbCrLf & "Check list for loading errors", Form.txtResults.Text)
+        Assert.False(Form.cmdSave.Enabled)
+        ' Without the linefeed terminator no *ESR? is answered.
+        Form.ckLF.Checked = False
+        LoadTable("1,CURR,0,0,x,NUM,SOUR" & vbCrLf)
+        Assert.Contains("1,CURR,0,0,NUM,SOUR Line  1 has ESR error of (no reply)", Form.txtResults.Text)
     End Sub
 
     <Fact>
