@@ -564,8 +564,9 @@ Friend Class frmMain
         End If
 
         If Not ImageList2.Images.ContainsKey(imageKey) Then
-            ImageList2.Images.Add(imageKey, GetShellopenIconAsImage(argPath))
-            ImageList2.Images.Add(imageKey & "-open", GetShellopenIconAsImage(argPath))
+            Dim shellIcon As Image = GetShellopenIconAsImage(argPath)
+            ImageList2.Images.Add(imageKey, shellIcon)
+            ImageList2.Images.Add(imageKey & "-open", shellIcon)
         End If
 
         Return imageKey
