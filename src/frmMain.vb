@@ -57,11 +57,11 @@ Friend Class frmMain
     Sub Tdelay(ByRef delaytime As Double)
         'DelayTime units - seconds, passed by reference
 
-        Dim ElapTime As Double
+        Dim StartTime As Double
 
         Try
-            ElapTime = VB.DateAndTime.Timer
-            Do Until (VB.DateAndTime.Timer - ElapTime + 86400) Mod 86400 >= delaytime
+            StartTime = VB.DateAndTime.Timer
+            Do Until (VB.DateAndTime.Timer - StartTime + 86400) Mod 86400 >= delaytime
             Loop
 
         Catch ex As Exception
@@ -471,7 +471,7 @@ Friend Class frmMain
         Process.Start(strPath & "\2399CmdLoaderHelp.chm")
     End Sub
 
-    Private Sub UserControl1_Load(sender As Object, e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmMain_LoadTreeRoot(sender As Object, e As System.EventArgs) Handles MyBase.Load
 
         Dim root As New TreeNode
 
@@ -564,7 +564,7 @@ Friend Class frmMain
         End If
 
         If Not ImageList2.Images.ContainsKey(imageKey) Then
-            Dim shellIcon As Image = GetShellopenIconAsImage(argPath)
+            Dim shellIcon As Image = GetShellIconAsImage(argPath)
             ImageList2.Images.Add(imageKey, shellIcon)
             ImageList2.Images.Add(imageKey & "-open", shellIcon)
         End If
@@ -573,7 +573,7 @@ Friend Class frmMain
 
     End Function
 
-    Function GetShellopenIconAsImage(ByVal argPath As String) As Image
+    Function GetShellIconAsImage(ByVal argPath As String) As Image
 
         ' A file gets the icon that the system associates with it; a folder, or a path that is
         ' neither, gets the application icon.
@@ -646,7 +646,7 @@ Friend Class frmMain
         'Send strings to 2399 data port
 
 
-        Dim Text1 As String = ""
+        Dim FileName As String = ""
 
         ANSINum = ""
         ANSIName = ""
@@ -664,14 +664,14 @@ Friend Class frmMain
         ESRCnt = 0
         cmdSave.Enabled = False
 
-        Text1 = TreeView1.SelectedNode.ToString
-        LstLoc = InStr(Text1, ":")
+        FileName = TreeView1.SelectedNode.ToString
+        LstLoc = InStr(FileName, ":")
         ' TreeNode.ToString returns "TreeNode: " plus the node text. The first ":" is therefore
         ' the one after "TreeNode", and starting two characters past it skips ": ". For example,
         ' "TreeNode: table.csv" gives LstLoc 9 and keeps "table.csv".
-        Text1 = Mid(Text1, LstLoc + 2, Len(Text1) - LstLoc)
+        FileName = Mid(FileName, LstLoc + 2, Len(FileName) - LstLoc)
         ' InStr uses binary comparison, so the name must contain lowercase "csv" somewhere in it.
-        If InStr(Text1, "csv") = 0 Then
+        If InStr(FileName, "csv") = 0 Then
             MsgBox("File must be a .csv file.  Correct file type and retry", vbOKOnly, "Invalid file type")
             Exit Sub
         End If
