@@ -635,7 +635,6 @@ Friend Class frmMain
         Dim ESRstr, DevError, CmdError As String
         Dim ESRCnt As Integer
         Dim IsaBufMax As Integer = 4096
-        Dim StrInComp As Boolean
         Dim ESRflag As Boolean
         Dim Type1, Subsys, Val1, Val2, Val3, StrS As String
         Dim LineStart As String
@@ -756,11 +755,7 @@ Friend Class frmMain
                             System.Console.Beep()
                             ' The button pressed is not checked; loading stops either way.
                             MsgBox("Sout error.  Check Command Table for errors.", MsgBoxStyle.OkCancel, "Sout Error")
-                            StrInComp = True
-
-                            If StrInComp Then
-                                Exit Sub
-                            End If
+                            Exit Sub
                         Else
                             Cmdstr = "*ESR?" 'Check Error Queue
                             Sout(Cmdstr)
