@@ -103,7 +103,7 @@ Friend Class frmMain
 
         ' With the box unchecked LFstr stays empty, and InStr with an empty search string returns
         ' 1. The loop below then stops after its first pass.
-        If ckLF.Checked = True Then LFstr = Chr(10)
+        If ckLF.Checked = True Then LFstr = vbLf
 
         Try
 
@@ -164,7 +164,7 @@ Friend Class frmMain
         txtResults.Text = "" 'clear the return results box
         ' Cut at the first CR if there is one, otherwise at the first LF. For example, "1" &
         ' vbCrLf & ">" becomes "1".
-        If ckDispAll.Checked = 0 Then  'Remove the cr and/or lf characters at the end of the string
+        If ckDispAll.Checked = False Then  'Remove the cr and/or lf characters at the end of the string
             If InStr(InStr1, vbCr) Then
                 InStr1 = Microsoft.VisualBasic.Left(InStr1, InStr(InStr1, vbCr) - 1)
             ElseIf InStr(InStr1, vbLf) Then
@@ -246,7 +246,7 @@ Friend Class frmMain
 
             DispString = OutStr
             If ckLF.Checked = True Then
-                OutStr = OutStr & Chr(10) ' add linefeed terminator
+                OutStr = OutStr & vbLf ' add linefeed terminator
                 DispString = DispString & "<lf>"
             End If
 
@@ -362,7 +362,7 @@ Friend Class frmMain
 
         Try
 
-            If e.KeyChar = ChrW(13) Then
+            If e.KeyChar = vbCr Then
                 cmdSend_Click(cmdSend, New System.EventArgs())
             End If
 
@@ -806,7 +806,7 @@ Friend Class frmMain
         Dim LpCnt As Integer
         ' The reply wait always looks for a linefeed, whether or not the linefeed box is checked.
         ' The box only controls what is appended to the outgoing string.
-        Eol = Chr(10)
+        Eol = vbLf
         txtError.Visible = False 'Turn off the error textbox
         ErrFlg = 0
         Try
@@ -817,9 +817,9 @@ Friend Class frmMain
 
             DispString = OutStr
             If ckLF.Checked = True Then
-                OutStr = OutStr & Chr(10) ' add linefeed terminator
+                OutStr = OutStr & vbLf ' add linefeed terminator
                 DispString = DispString & "<lf>"
-                Eol = Chr(10)
+                Eol = vbLf
             End If
 
             Len1 = Len(OutStr)
