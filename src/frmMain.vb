@@ -291,11 +291,9 @@ Friend Class frmMain
 
         curPath = System.IO.Directory.GetCurrentDirectory
         If InStr(curPath, "\bin") Then
-            Dim Len1 = Len(curPath)
-            ' InStr gives the 1-based position p of "\bin", and Len1 - (Len1 - p) equals p. Left
-            ' therefore keeps everything up to the backslash before "bin". For example,
-            ' "C:\Proj\bin\Debug" gives p = 8 and path "C:\Proj\".
-            path = Microsoft.VisualBasic.Left(curPath, Len1 - (Len1 - InStr(curPath, "\bin")))
+            ' InStr gives the 1-based position of "\bin", so Left keeps everything up to the
+            ' backslash before "bin". For example, "C:\Proj\bin\Debug" gives path "C:\Proj\".
+            path = Microsoft.VisualBasic.Left(curPath, InStr(curPath, "\bin"))
         End If
         System.IO.Directory.SetCurrentDirectory(path)
         ' mRootPath keeps the original directory, while the working directory now points at path.
